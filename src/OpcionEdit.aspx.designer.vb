@@ -275,10 +275,4 @@ Partial Public Class Panel_OpcionEdit
             Return CType(Me.Context.Profile, Global.System.Web.Profile.DefaultProfile)
         End Get
     End Property
-
-    Protected ReadOnly Property ApplicationInstance() As Global.ASP.global_asax
-        Get
-            Return CType(Me.Context.ApplicationInstance, Global.ASP.global_asax)
-        End Get
-    End Property
 End Class
