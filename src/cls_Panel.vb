@@ -8,7 +8,7 @@ Namespace Bridge
 
         ' Con Flag, una lista que ya tiene sus opciones (las de ViewState en un postback) queda como esta.
         Public Sub MostrarPosibles(ByVal Mano As Long, ByVal Lista As RadioButtonList, ByVal Flag As Boolean)
-            If Flag And Lista.Items.Count > 0 Then Exit Sub
+            If Flag AndAlso Lista.Items.Count > 0 Then Exit Sub
             Dim rs As DataSet = Consultar("SELECT pos_id, pos_Texto, pos_Puntos FROM Posibles WHERE pos_Mano = @p0 ORDER BY pos_id", Mano)
             For Each dr As DataRow In rs.Tables(0).Rows
                 Lista.Items.Add(New ListItem(dr("pos_Texto") & " (" & dr("pos_Puntos") & ")", dr("pos_Texto") & "-" & dr("pos_id")))

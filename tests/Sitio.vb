@@ -1,4 +1,4 @@
-' Starts the site with the README's command on a port of its own, and puts the tests' hands into its database.
+' Arranca el sitio con el comando del README en un puerto propio y pone en su base las manos de las pruebas (desde 900000).
 Public Class Sitio
     Implements IDisposable
 
@@ -17,7 +17,7 @@ Public Class Sitio
         Borrar()
     End Sub
 
-    ' Adds the calls at the end of the hand's auction; returns the last one's rem_id.
+    ' Agrega las llamadas al final del remate de la mano; devuelve el rem_id de la ultima.
     Public Function Remate(ByVal Mano As Long, ByVal ParamArray Llamadas() As String) As Long
         Dim id As Long
         For Each llamada As String In Llamadas
@@ -51,7 +51,7 @@ Public Class Sitio
     End Sub
 End Class
 
-' A browser's visit: it opens the page, then posts its form back with the hidden fields, as a click does.
+' La visita de un navegador: abre la pagina y luego envia su formulario con los campos ocultos, como lo hace un clic.
 Public Class Pagina
     Private ReadOnly Cliente As New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer, .AllowAutoRedirect = False})
     Private ReadOnly Direccion As String
@@ -62,7 +62,7 @@ Public Class Pagina
         Html = Cliente.GetStringAsync(Direccion).Result
     End Sub
 
-    ' Clicks an ImageButton, with the fields given as "name=value" changed from what the form holds.
+    ' Clic en un ImageButton, con los campos dados como "nombre=valor" cambiados respecto del formulario.
     Public Sub Clic(ByVal Boton As String, ByVal ParamArray Cambios() As String)
         Html = Enviar(Cambios.Concat({Boton & ".x=5", Boton & ".y=5"})).Content.ReadAsStringAsync().Result
     End Sub
@@ -82,7 +82,7 @@ Public Class Pagina
         Return Cliente.PostAsync(Direccion, New FormUrlEncodedContent(campos)).Result
     End Function
 
-    ' The calls that the page offers, by their buttons' names without "ibu_".
+    ' Las llamadas que ofrece la pagina, por el nombre de sus botones sin "ibu_".
     Public Function Llamadas() As String
         Return String.Join(" ", From m As Match In Regex.Matches(Html, "<input type=""image"" name=""ibu_(\w+)""") Let c = m.Groups(1).Value Where Not c.StartsWith("Logo") Select c)
     End Function
@@ -91,7 +91,7 @@ Public Class Pagina
         Return (From m As Match In Regex.Matches(Html, "<label for=""rab_Opciones_\d+"">([^<]*)<") Select WebUtility.HtmlDecode(m.Groups(1).Value)).ToArray()
     End Function
 
-    ' The value of the saved answer with that call, as rab_Opciones posts it.
+    ' El valor de la opcion guardada con esa llamada, como lo envia rab_Opciones.
     Public Function Opcion(ByVal Llamada As String) As String
         Return Regex.Match(Html, "name=""rab_Opciones"" value=""(" & Llamada & "-\d+)""").Groups(1).Value
     End Function
