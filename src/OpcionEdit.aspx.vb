@@ -16,7 +16,7 @@ Partial Class Panel_OpcionEdit
         lbl_Mensaje.Visible = False
         obj_Panel.MostrarPosibles(Request("mano"), rab_Opciones, True)
         Leer_Remate(Val(Right(sender.id, 1)))
-        lbl_Titulo.Text = Request("texto")
+        lbl_Titulo.Text = Server.HtmlEncode(Request("texto"))
 
         Select Case Session("PanelTipo")
             Case 1
@@ -299,6 +299,9 @@ Partial Class Panel_OpcionEdit
                 End If
                 If Nivel = 6 Then
                     ibu_Nivel6.Visible = False
+                End If
+                If Nivel = 7 Then
+                    ibu_Nivel7.Visible = False
                 End If
             Case "P"
                 ibu_Pica.Visible = False

@@ -12,8 +12,8 @@ Public Class OpcionEditTests
         Sitio.Remate(900001, "1C", "X", "PASS")
         Dim remate As Long = Sitio.Remate(900001, "1P")
         Sitio.Posible(900001, "1P", 10)
-        Dim p As New Pagina(900001, remate, "Problema 7")
-        Assert.Contains("<span id=""lbl_Titulo"">Problema 7</span>", p.Html)
+        Dim p As New Pagina(900001, remate, "Problema <7> & 8")
+        Assert.Contains("<span id=""lbl_Titulo"">Problema &lt;7&gt; &amp; 8</span>", p.Html)
         Assert.Equal({"1P (10)"}, p.Opciones())
         Assert.Equal("Nivel1 Nivel2 Nivel3 Nivel4 Nivel5 Nivel6 Nivel7 Pica NT Pass Redoblo Otros", p.Llamadas())
     End Sub
