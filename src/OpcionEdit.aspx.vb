@@ -128,7 +128,7 @@ Partial Class Panel_OpcionEdit
 
     End Sub
     Private Sub Grabar_Opcion(ByVal Mano As Long, ByVal Texto As String)
-        Dim testr As String
+        Dim IdOpcion As String
 
         Select Case rab_Tipo.SelectedItem.Value
             Case "Adicionar"
@@ -146,11 +146,11 @@ Partial Class Panel_OpcionEdit
                 End If
             Case "Actualizar"
                 If Not (IsNothing(rab_Opciones.SelectedItem)) Then
-                    testr = Right(rab_Opciones.SelectedItem.Value, Len(rab_Opciones.SelectedItem.Value) - InStr(rab_Opciones.SelectedItem.Value, "-"))
+                    IdOpcion = Right(rab_Opciones.SelectedItem.Value, Len(rab_Opciones.SelectedItem.Value) - InStr(rab_Opciones.SelectedItem.Value, "-"))
                     If txt_Puntos.Text <> "" Then
                         If IsNumeric(txt_Puntos.Text) Then
 
-                            obj_Panel.UpdPosibleRemate(Mano, Texto, txt_Puntos.Text, testr)
+                            obj_Panel.UpdPosibleRemate(Mano, Texto, txt_Puntos.Text, IdOpcion)
                         Else
                             lbl_Mensaje.Text = "Puntaje de la opcion debe ser un número"
                             lbl_Mensaje.Visible = True

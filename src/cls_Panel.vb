@@ -6,9 +6,9 @@ Namespace Bridge
             Return Consultar("SELECT rem_id, rem_Texto, rem_PC FROM Remates WHERE rem_Mano = @p0 ORDER BY rem_id", Mano)
         End Function
 
-        ' Con Flag, una lista que ya tiene sus opciones (las de ViewState en un postback) queda como esta.
-        Public Sub MostrarPosibles(ByVal Mano As Long, ByVal Lista As RadioButtonList, ByVal Flag As Boolean)
-            If Flag AndAlso Lista.Items.Count > 0 Then Exit Sub
+        ' Con SoloSiVacia, una lista que ya tiene sus opciones (las de ViewState en un postback) queda como esta.
+        Public Sub MostrarPosibles(ByVal Mano As Long, ByVal Lista As RadioButtonList, ByVal SoloSiVacia As Boolean)
+            If SoloSiVacia AndAlso Lista.Items.Count > 0 Then Exit Sub
             Dim rs As DataSet = Consultar("SELECT pos_id, pos_Texto, pos_Puntos FROM Posibles WHERE pos_Mano = @p0 ORDER BY pos_id", Mano)
             For Each dr As DataRow In rs.Tables(0).Rows
                 Lista.Items.Add(New ListItem(dr("pos_Texto") & " (" & dr("pos_Puntos") & ")", dr("pos_Texto") & "-" & dr("pos_id")))
